@@ -32,8 +32,8 @@ namespace SPortV
         {
             int Open_Err;
 
-            // COMName is set even when opening fails. Later Open calls then return 0 with an
-            // "already open" or "open earlier" message until Close clears it.
+            // COMName holds the port's name while it is open. Later Open calls then return 0 with
+            // an "already open" or "open earlier" message until Close clears it.
             if (Strings.Len(COMName) == 0)
             {
                 CommStatus = CommOpenPort(pname, timeout , baudrate);
@@ -48,6 +48,7 @@ namespace SPortV
                 else
                 {
                     CommError("Can't open Port " + COMName);
+                    COMName = "";
                 }
             }
 
