@@ -1,6 +1,11 @@
 Public Class RGB_LED_UITests
     Inherits UserActions
 
+    ' What Open enables and Close disables.
+    Private Function PortControls() As Object()
+        Return {Form.mnuClosePort, Form.btnExe, Form.mnuLog, Form.scrR, Form.scrG, Form.scrB, Form.scrA, Form.chkR, Form.chkG, Form.chkB, Form.chkA}
+    End Function
+
     <Fact>
     Public Sub StartListsTheSerialPorts()
         Assert.Contains(PortName, Form.mnuPorts.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text))
@@ -21,7 +26,7 @@ Public Class RGB_LED_UITests
         Assert.Equal("1", Form.lblMsg.Text)
         Assert.False(Form.mnuOpenPort.Enabled)
         Assert.False(Form.mnuPorts.Enabled)
-        For Each control As Object In {Form.mnuClosePort, Form.btnExe, Form.mnuLog, Form.scrR, Form.scrG, Form.scrB, Form.scrA, Form.chkR, Form.chkG, Form.chkB, Form.chkA}
+        For Each control In PortControls()
             Assert.True(control.Enabled)
         Next
     End Sub
@@ -34,10 +39,9 @@ Public Class RGB_LED_UITests
 
         Assert.Equal("0 Can't open Port /dev/ttyUSB-gone", Form.lblMsg.Text)
         Assert.True(Form.mnuOpenPort.Enabled)
-        Assert.False(Form.mnuClosePort.Enabled)
-        Assert.False(Form.btnExe.Enabled)
-        Assert.False(Form.scrR.Enabled)
-        Assert.False(Form.chkR.Enabled)
+        For Each control In PortControls()
+            Assert.False(control.Enabled)
+        Next
     End Sub
 
     <Fact>
@@ -48,7 +52,7 @@ Public Class RGB_LED_UITests
         Assert.Equal("1", Form.lblMsg.Text)
         Assert.True(Form.mnuOpenPort.Enabled)
         Assert.True(Form.mnuPorts.Enabled)
-        For Each control As Object In {Form.mnuClosePort, Form.btnExe, Form.mnuLog, Form.scrR, Form.scrG, Form.scrB, Form.scrA, Form.chkR, Form.chkG, Form.chkB, Form.chkA}
+        For Each control In PortControls()
             Assert.False(control.Enabled)
         Next
     End Sub
