@@ -7,7 +7,8 @@ Public Class UserActions
 
     Public Shared ReadOnly PortName As String = Environment.GetEnvironmentVariable("LED_PORT")
     Protected ReadOnly Form As New RGB_LED_UI.RGB_LED_UI
-    Private ReadOnly LogStart As Long = New IO.FileInfo(Environment.GetEnvironmentVariable("LED_LOG")).Length
+    Private Shared ReadOnly DeviceLog As String = Environment.GetEnvironmentVariable("LED_LOG")
+    Private ReadOnly LogStart As Long = New IO.FileInfo(DeviceLog).Length
 
     Public Sub New()
         Form.Show()
@@ -59,7 +60,7 @@ Public Class UserActions
     Protected Sub AssertDeviceReceived(ParamArray lines As String())
         Dim received As String() = {}
         For i = 1 To 50
-            Using log As New IO.FileStream(Environment.GetEnvironmentVariable("LED_LOG"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            Using log As New IO.FileStream(DeviceLog, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 log.Seek(LogStart, IO.SeekOrigin.Begin)
                 received = New IO.StreamReader(log).ReadToEnd().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             End Using
