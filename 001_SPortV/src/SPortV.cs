@@ -36,7 +36,7 @@ namespace SPortV
             // an "already open" or "open earlier" message until Close clears it.
             if (Strings.Len(COMName) == 0)
             {
-                CommStatus = CommOpenPort(pname, timeout , baudrate);
+                CommStatus = CommOpenPort(pname, timeout, baudrate);
                 COMName = pname;
                 Open_Err = CommStatus;
 
@@ -180,9 +180,7 @@ namespace SPortV
 
         public string LastError()
         {
-            string Last_Error;
-            Last_Error = LastErr;
-            return Last_Error;
+            return LastErr;
         }
 
         public int Write(string strout)
