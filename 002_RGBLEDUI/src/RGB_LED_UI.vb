@@ -105,8 +105,6 @@ Public Class RGB_LED_UI
     ' execute direct command
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
-        Dim lmbuf As String = ""
-
         ClearErrMsg()
         Dim rv As Integer = sport.Write(cboCmd.Text)
         DisplayErrMsg(rv)
@@ -166,8 +164,7 @@ Public Class RGB_LED_UI
 
 #Region "Click Events"
     Private Sub OptionClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim clicked_item As New ToolStripMenuItem
-        clicked_item = sender
+        Dim clicked_item As ToolStripMenuItem = sender
         ' The menu item text is the port name later passed to sport.Open.
         COMName = clicked_item.Text
         mnuPorts.Text = "Port-" + COMName
@@ -196,7 +193,7 @@ Public Class RGB_LED_UI
                 ' result stays within 0..500 only while Contr_Min <= Contr_Max <= Contr_Range.
                 Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
                 Dim cmd As String = "AVA" + cmd_value.ToString(fmt)
-                Dim rv As Integer = sport.Write(cmd)
+                sport.Write(cmd)
                 DisplayMsg(cmd)
 
             Else
@@ -221,7 +218,7 @@ Public Class RGB_LED_UI
 
                 Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
                 Dim cmd As String = "AVB" + cmd_value.ToString(fmt)
-                Dim rv As Integer = sport.Write(cmd)
+                sport.Write(cmd)
                 DisplayMsg(cmd)
 
             Else
@@ -244,7 +241,7 @@ Public Class RGB_LED_UI
 
                 Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
                 Dim cmd As String = "AVC" + cmd_value.ToString(fmt)
-                Dim rv As Integer = sport.Write(cmd)
+                sport.Write(cmd)
                 DisplayMsg(cmd)
 
             Else
@@ -267,7 +264,7 @@ Public Class RGB_LED_UI
 
                 Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
                 Dim cmd As String = "AVD" + cmd_value.ToString(fmt)
-                Dim rv As Integer = sport.Write(cmd)
+                sport.Write(cmd)
                 DisplayMsg(cmd)
 
             Else
