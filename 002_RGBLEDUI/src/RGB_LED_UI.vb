@@ -191,7 +191,7 @@ Public Class RGB_LED_UI
                 ' 100. The mapping is inverted: with the defaults (Contr_Min 70, Contr_Max 350,
                 ' Current_Range 280), 0 gives 430, 50 gives 290 ("AVA290") and 100 gives 150. The
                 ' result stays within 0..500 only while Contr_Min <= Contr_Max <= Contr_Range.
-                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
+                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(value * Current_Range / 100))
                 Dim cmd As String = "AVA" + cmd_value.ToString(fmt)
                 sport.Write(cmd)
                 DisplayMsg(cmd)
@@ -216,7 +216,7 @@ Public Class RGB_LED_UI
             txtG.Text = value.ToString(fmt)
             If mode = 0 Then
 
-                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
+                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(value * Current_Range / 100))
                 Dim cmd As String = "AVB" + cmd_value.ToString(fmt)
                 sport.Write(cmd)
                 DisplayMsg(cmd)
@@ -239,7 +239,7 @@ Public Class RGB_LED_UI
             txtB.Text = value.ToString(fmt)
             If mode = 0 Then
 
-                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
+                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(value * Current_Range / 100))
                 Dim cmd As String = "AVC" + cmd_value.ToString(fmt)
                 sport.Write(cmd)
                 DisplayMsg(cmd)
@@ -262,7 +262,7 @@ Public Class RGB_LED_UI
             txtA.Text = value.ToString(fmt)
             If mode = 0 Then
 
-                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(value) * Current_Range / 100))
+                Dim cmd_value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(value * Current_Range / 100))
                 Dim cmd As String = "AVD" + cmd_value.ToString(fmt)
                 sport.Write(cmd)
                 DisplayMsg(cmd)
@@ -285,7 +285,7 @@ Public Class RGB_LED_UI
 
         ' Computed once so all four channels receive the same command value; see scrR_Scroll for
         ' the mapping.
-        Dim value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(Convert.ToSingle(scrv) * Current_Range / 100))
+        Dim value As Integer = Contr_Range - (Contr_Min + Convert.ToInt32(scrv * Current_Range / 100))
         Dim cmd_value As String = value.ToString(fmt)
         Dim value_str As String = scrv.ToString(fmt)
 
