@@ -1,10 +1,12 @@
 Public Class RGB_LED_UITests
     Inherits UserActions
 
-    ' What Open enables and Close disables.
-    Private Function PortControls() As Object()
-        Return {Form.mnuClosePort, Form.btnExe, Form.mnuLog, Form.scrR, Form.scrG, Form.scrB, Form.scrA, Form.chkR, Form.chkG, Form.chkB, Form.chkA}
-    End Function
+    ' Checks the controls that Open enables and Close disables.
+    Private Sub AssertPortControlsEnabled(ByVal enabled As Boolean)
+        For Each control In {Form.mnuClosePort, Form.btnExe, Form.mnuLog, Form.scrR, Form.scrG, Form.scrB, Form.scrA, Form.chkR, Form.chkG, Form.chkB, Form.chkA}
+            Assert.Equal(enabled, control.Enabled)
+        Next
+    End Sub
 
     <Fact>
     Public Sub StartListsTheSerialPorts()
@@ -26,9 +28,7 @@ Public Class RGB_LED_UITests
         Assert.Equal("1", Form.lblMsg.Text)
         Assert.False(Form.mnuOpenPort.Enabled)
         Assert.False(Form.mnuPorts.Enabled)
-        For Each control In PortControls()
-            Assert.True(control.Enabled)
-        Next
+        AssertPortControlsEnabled(True)
     End Sub
 
     <Fact>
@@ -39,9 +39,7 @@ Public Class RGB_LED_UITests
 
         Assert.Equal("0 Can't open Port /dev/ttyUSB-gone", Form.lblMsg.Text)
         Assert.True(Form.mnuOpenPort.Enabled)
-        For Each control In PortControls()
-            Assert.False(control.Enabled)
-        Next
+        AssertPortControlsEnabled(False)
     End Sub
 
     <Fact>
@@ -52,9 +50,7 @@ Public Class RGB_LED_UITests
         Assert.Equal("1", Form.lblMsg.Text)
         Assert.True(Form.mnuOpenPort.Enabled)
         Assert.True(Form.mnuPorts.Enabled)
-        For Each control In PortControls()
-            Assert.False(control.Enabled)
-        Next
+        AssertPortControlsEnabled(False)
     End Sub
 
     <Fact>
